@@ -5,9 +5,9 @@ Public Class frmMain
     ''' 获取并更新文件和所属用户
     ''' </summary>
     Private Function getuserfile(ByVal wmips As ManagementObjectCollection, ByVal ID As Integer) As String()
-        ' Both entries stay Nothing when no WMI row matches the ID, for example a process started
-        ' after the Win32_Process query ran.
-        Dim mis(1) As String
+        ' Both entries stay empty when no WMI row matches the ID, for example a process started
+        ' after the Win32_Process query ran. Empty, not Nothing: SubItems.AddRange skips Nothing.
+        Dim mis() As String = {"", ""}
         Dim obj As ManagementObject
         ' This is a full scan for each call, so the load costs processes times WMI rows.
         For Each obj In wmips
