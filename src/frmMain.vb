@@ -220,9 +220,14 @@ Public Class frmMain
                 End With
             Else
                 Dim userfile() As String = getuserfile(mngobody, p.Id)
-                With ListView1.Items.Add(p.ProcessName).SubItems
-                    .AddRange({p.Id.ToString, userfile(0), (p.WorkingSet64 / 1024R).ToString, p.StartTime.ToString, getpri(p.PriorityClass), userfile(1), p.MainWindowTitle})
-                End With
+                Try
+                    With ListView1.Items.Add(p.ProcessName).SubItems
+                        .AddRange({p.Id.ToString, userfile(0), (p.WorkingSet64 / 1024R).ToString, p.StartTime.ToString, getpri(p.PriorityClass), userfile(1), p.MainWindowTitle})
+                    End With
+                Catch ex As InvalidOperationException
+                    ' The process ended while the list loaded: it is left out, with the row begun for it.
+                    ListView1.Items.Cast(Of ListViewItem).Where(Function(r) r.SubItems.Count = 1).ToList().ForEach(Sub(r) r.Remove())
+                End Try
             End If
 
 
