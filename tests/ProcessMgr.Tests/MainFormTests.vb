@@ -39,6 +39,21 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub Load_LeavesTheFileCellEmptyWhereThePathCannotBeRead()
+        ' The first sleep ends unreaped, a zombie, so /proc holds no executable link for it.
+        Using parent As Process = Process.Start(New ProcessStartInfo("sh", "-c 'sleep 0 & echo $!; exec sleep 60'") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim zombie As String = parent.StandardOutput.ReadLine()
+            Threading.Thread.Sleep(500)
+            Using form As frmMain = OpenMain()
+                Dim cells As ListViewItem.ListViewSubItemCollection = List(form).Items.Cast(Of ListViewItem).Single(Function(r) r.SubItems(1).Text = zombie).SubItems
+                Assert.Equal(8, cells.Count)
+                Assert.Equal("", cells(6).Text)
+            End Using
+            parent.Kill()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Refresh_ShowsNewProcessesAndDropsEndedOnes()
         Using form As frmMain = OpenMain(), child As Process = StartSleep()
             Menu(form, "tsmiRefresh").PerformClick()
@@ -59,6 +74,17 @@ Public Class MainFormTests
             Assert.True(child.WaitForExit(5000))
             Assert.Null(Row(form, child))
             Assert.EndsWith(" " & (before - 1) & "个进程", StatusText(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Terminate_DropsTheRowOfAProcessThatHasAlreadyEnded()
+        Using child As Process = StartSleep(), form As frmMain = OpenMain()
+            child.Kill()
+            child.WaitForExit()
+            Row(form, child).Selected = True
+            Menu(form, "tsmiTerminate").PerformClick()
+            Assert.Null(Row(form, child))
         End Using
     End Sub
 
