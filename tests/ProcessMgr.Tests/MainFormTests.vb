@@ -11,6 +11,12 @@ Imports Xunit
 ''' </summary>
 Public Class MainFormTests
 
+    Shared Sub New()
+        ' Xvfb starts the pointer at the screen's centre, over the list; Mono's ListView throws on a
+        ' mouse hover while the list loads, so the pointer is moved to the corner, off the window.
+        Cursor.Position = Drawing.Point.Empty
+    End Sub
+
     <Fact>
     Public Sub Start_TheProgramKeepsItsMainWindowOpen()
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProcessMgr.exe")
