@@ -14,9 +14,11 @@ Public Class frmMain
             If Convert.ToInt32(obj.GetPropertyValue("ProcessId")) = ID Then
                 '参数数组第一个元素返回用户名，第二个元素返回所属域
                 Dim argsor(1) As Object
-                obj.InvokeMethod("GetOwner", argsor)
-                ' GetOwner fills argsor in place, so the cell reads domain / user.
-                mis(0) = argsor(1).ToString & " / " & argsor(0).ToString
+                ' GetOwner fills argsor in place, so the cell reads domain / user. It returns 0 on
+                ' success; where it fails, as for the System process, argsor stays empty and so does the cell.
+                If Convert.ToInt32(obj.InvokeMethod("GetOwner", argsor)) = 0 Then
+                    mis(0) = argsor(1).ToString & " / " & argsor(0).ToString
+                End If
                 If IsNothing(obj.GetPropertyValue("ExecutablePath")) = False Then
                     mis(1) = obj.GetPropertyValue("ExecutablePath").ToString
 
@@ -196,6 +198,9 @@ Public Class frmMain
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ToolStripProgressBar1.Visible = True
         ToolStripStatusLabel1.Text = "进程加载"
+        ' The menu stays off while the list loads: DoEvents below would otherwise run its items
+        ' inside the load, and a refresh there would clear the list mid-load.
+        ContextMenuStrip1.Enabled = False
         ' This lets the status label and marquee paint before the long load starts.
         Application.DoEvents()
 
@@ -227,6 +232,10 @@ Public Class frmMain
                 Catch ex As InvalidOperationException
                     ' The process ended while the list loaded: it is left out, with the row begun for it.
                     ListView1.Items.Cast(Of ListViewItem).Where(Function(r) r.SubItems.Count = 1).ToList().ForEach(Sub(r) r.Remove())
+                Catch ex As System.ComponentModel.Win32Exception
+                    ' Access to the process is denied, as to a protected one when not elevated: it stays
+                    ' listed, with its start time and priority cells empty.
+                    ListView1.Items.Cast(Of ListViewItem).Single(Function(r) r.SubItems.Count = 1).SubItems.AddRange({p.Id.ToString, userfile(0), (p.WorkingSet64 / 1024R).ToString, "", "", userfile(1), p.MainWindowTitle})
                 End Try
             End If
 
@@ -240,6 +249,7 @@ Public Class frmMain
         ListView1.EndUpdate()
         Me.Cursor = Cursors.Default
         ToolStripProgressBar1.Visible = False
+        ContextMenuStrip1.Enabled = True
         updatestatus()
     End Sub
 
