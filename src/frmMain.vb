@@ -7,26 +7,26 @@ Public Class frmMain
     Private Function getuserfile(ByVal wmips As ManagementObjectCollection, ByVal ID As Integer) As String()
         ' Both entries stay empty when no WMI row matches the ID, for example a process started
         ' after the Win32_Process query ran. Empty, not Nothing: SubItems.AddRange skips Nothing.
-        Dim mis() As String = {"", ""}
+        Dim userfile() As String = {"", ""}
         Dim obj As ManagementObject
         ' This is a full scan for each call, so the load costs processes times WMI rows.
         For Each obj In wmips
             If Convert.ToInt32(obj.GetPropertyValue("ProcessId")) = ID Then
                 '参数数组第一个元素返回用户名，第二个元素返回所属域
-                Dim argsor(1) As Object
-                ' GetOwner fills argsor in place, so the cell reads domain / user. It returns 0 on
-                ' success; where it fails, as for the System process, argsor stays empty and so does the cell.
-                If Convert.ToInt32(obj.InvokeMethod("GetOwner", argsor)) = 0 Then
-                    mis(0) = argsor(1).ToString & " / " & argsor(0).ToString
+                Dim ownerargs(1) As Object
+                ' GetOwner fills ownerargs in place, so the cell reads domain / user. It returns 0 on
+                ' success; where it fails, as for the System process, ownerargs stays empty and so does the cell.
+                If Convert.ToInt32(obj.InvokeMethod("GetOwner", ownerargs)) = 0 Then
+                    userfile(0) = ownerargs(1).ToString & " / " & ownerargs(0).ToString
                 End If
                 If IsNothing(obj.GetPropertyValue("ExecutablePath")) = False Then
-                    mis(1) = obj.GetPropertyValue("ExecutablePath").ToString
+                    userfile(1) = obj.GetPropertyValue("ExecutablePath").ToString
 
                 End If
                 Exit For
             End If
         Next
-        Return mis
+        Return userfile
     End Function
     ''' <summary>
     ''' 获取进程优先级
@@ -205,9 +205,9 @@ Public Class frmMain
         Application.DoEvents()
 
         Dim myplist As Process() = Process.GetProcesses
-        Dim mngobody As ManagementObjectCollection
+        Dim wmips As ManagementObjectCollection
         ' One query covers all processes and is reused for each row instead of querying per ID.
-        mngobody = (New ManagementObjectSearcher("select * from Win32_Process")).Get()
+        wmips = (New ManagementObjectSearcher("select * from Win32_Process")).Get()
         ListView1.BeginUpdate()
         Me.Cursor = Cursors.WaitCursor
         ListView1.Items.Clear()
@@ -224,7 +224,7 @@ Public Class frmMain
                     .AddRange({p.Id.ToString, "", (p.WorkingSet64 / 1024R).ToString})
                 End With
             Else
-                Dim userfile() As String = getuserfile(mngobody, p.Id)
+                Dim userfile() As String = getuserfile(wmips, p.Id)
                 Try
                     With ListView1.Items.Add(p.ProcessName).SubItems
                         .AddRange({p.Id.ToString, userfile(0), (p.WorkingSet64 / 1024R).ToString, p.StartTime.ToString, getpri(p.PriorityClass), userfile(1), p.MainWindowTitle})
