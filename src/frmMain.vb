@@ -54,7 +54,7 @@ Public Class frmMain
     ''' 更新状态栏
     ''' </summary>
     Private Sub updatestatus()
-        ToolStripStatusLabel1.Text = DateTime.Now.ToLocalTime.ToString & Space(2) & "快照" & Space(20) & ListView1.Items.Count.ToString & "个进程"
+        ToolStripStatusLabel1.Text = DateTime.Now.ToString & Space(2) & "快照" & Space(20) & ListView1.Items.Count.ToString & "个进程"
     End Sub
 
 #Region "右键菜单事件"
