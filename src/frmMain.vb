@@ -225,17 +225,19 @@ Public Class frmMain
                 End With
             Else
                 Dim userfile() As String = getuserfile(wmips, p.Id)
+                Dim row As ListViewItem = Nothing
                 Try
-                    With ListView1.Items.Add(p.ProcessName).SubItems
+                    row = ListView1.Items.Add(p.ProcessName)
+                    With row.SubItems
                         .AddRange({p.Id.ToString, userfile(0), (p.WorkingSet64 / 1024R).ToString, p.StartTime.ToString, getpri(p.PriorityClass), userfile(1), p.MainWindowTitle})
                     End With
                 Catch ex As InvalidOperationException
                     ' The process ended while the list loaded: it is left out, with the row begun for it.
-                    ListView1.Items.Cast(Of ListViewItem).Where(Function(r) r.SubItems.Count = 1).ToList().ForEach(Sub(r) r.Remove())
+                    If row IsNot Nothing Then row.Remove()
                 Catch ex As System.ComponentModel.Win32Exception
                     ' Access to the process is denied, as to a protected one when not elevated: it stays
                     ' listed, with its start time and priority cells empty.
-                    ListView1.Items.Cast(Of ListViewItem).Single(Function(r) r.SubItems.Count = 1).SubItems.AddRange({p.Id.ToString, userfile(0), (p.WorkingSet64 / 1024R).ToString, "", "", userfile(1), p.MainWindowTitle})
+                    row.SubItems.AddRange({p.Id.ToString, userfile(0), (p.WorkingSet64 / 1024R).ToString, "", "", userfile(1), p.MainWindowTitle})
                 End Try
             End If
 
